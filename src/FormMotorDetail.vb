@@ -152,6 +152,7 @@ Partial Public Class FormMotorDetail
             GridMotorCalc.Name = "GridMotorCalc"                                                                'オブジェクト名
             GridMotorCalc.Parent = PanelMotorCalc                                                               '親
             GridMotorCalc.ColumnCount = 10                                                                      '列数
+            GridMotorCalc.AllowUserToAddRows = False                                                            '行追加許可
             GridMotorCalc.RowCount = 8                                                                          '行数
             AddHandler GridMotorCalc.CellPainting, AddressOf GridMotorBaseDrawCell                              '描画
 
@@ -185,6 +186,7 @@ Partial Public Class FormMotorDetail
             GridMotorOpt.Parent = PanelMotorOpt                                                                 '親
             ' Initialize may reshape this grid to two columns and three rows.
             GridMotorOpt.ColumnCount = 5                                                                        '列数
+            GridMotorOpt.AllowUserToAddRows = False                                                             '行追加許可
             GridMotorOpt.RowCount = 2                                                                           '行数
 
             GridMotorOpt.Width = PanelMotorCalc.Width                                                           '幅
