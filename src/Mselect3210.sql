@@ -122,17 +122,17 @@ INSERT INTO s_message (msg_cd, msg_class, msg_control, msg_value) VALUES
 (507, 'form_commit_motor_print_menu', 'PrintJudgement', 'Judgement: ');
 
 -- Units: the rate is how many of the unit make one second, metre, ...
-CREATE TABLE s_measure (measure_kind TEXT PRIMARY KEY, measure_name TEXT NOT NULL, measure_caption TEXT NOT NULL, measure_rate REAL NOT NULL);
+CREATE TABLE s_measure (measure_kind TEXT PRIMARY KEY, measure_name TEXT NOT NULL, measure_caption TEXT NOT NULL, measure_rate DOUBLE NOT NULL);
 INSERT INTO s_measure VALUES ('time', 'Time', 'ms', 1000);
 
 -- The drive pattern: speed [r/min] over time [s], and the S-curve acceleration in use.
-CREATE TABLE t_drive_pattern (point_no INTEGER PRIMARY KEY, time_s REAL NOT NULL, speed REAL NOT NULL);
+CREATE TABLE t_drive_pattern (point_no INTEGER PRIMARY KEY, time_s DOUBLE NOT NULL, speed DOUBLE NOT NULL);
 INSERT INTO t_drive_pattern VALUES (1, 0, 0), (2, 0.1, 3000), (3, 0.4, 3000), (4, 0.5, 0), (5, 0.7, 0);
-CREATE TABLE s_sigmoidal_curve (curve_cd INTEGER PRIMARY KEY, motor_caption TEXT NOT NULL, modulus REAL NOT NULL, in_use INTEGER NOT NULL);
+CREATE TABLE s_sigmoidal_curve (curve_cd INTEGER PRIMARY KEY, motor_caption TEXT NOT NULL, modulus DOUBLE NOT NULL, in_use INTEGER NOT NULL);
 INSERT INTO s_sigmoidal_curve VALUES (1, 'Linear', 0, 0), (2, 'S-curve', 0.5, 1);
 
 -- The saved selection: ProductType 2 is brushless.
-CREATE TABLE t_selection (selection_no INTEGER PRIMARY KEY, ID INTEGER NOT NULL, ProductType INTEGER NOT NULL, StoppingAccuracy REAL NOT NULL,
+CREATE TABLE t_selection (selection_no INTEGER PRIMARY KEY, ID INTEGER NOT NULL, ProductType INTEGER NOT NULL, StoppingAccuracy DOUBLE NOT NULL,
   Shaft TEXT NOT NULL, GearType TEXT NOT NULL, PositionRange TEXT NOT NULL);
 INSERT INTO t_selection VALUES
 (1, 1001, 1, 0.02, 'Round shaft', 'Parallel shaft', '0.5 mm'),
@@ -144,14 +144,14 @@ INSERT INTO t_selection VALUES
 CREATE TABLE t_motor (ID INTEGER PRIMARY KEY, Model TEXT, GearHead TEXT, Amplifier1 TEXT, Amplifier2 TEXT, IsWithCable INTEGER, Output TEXT,
   Phase TEXT, Supply TEXT, Encoder TEXT, Brake TEXT, Gear TEXT, ReducingRatio TEXT, Backlash TEXT, OilSeal TEXT, InterfaceValue TEXT,
   IsBrushless INTEGER, SeriesValue TEXT, FunctionValue TEXT, MotorShaftID INTEGER, GearShaftID INTEGER,
-  RotorInertia REAL, AllowableMomentMotor REAL, JL REAL, InertiaRatio REAL, RatedSpeed REAL, MinSpeed REAL, MaxSpeedMax REAL, MinSpeedMin REAL,
-  RatedTorque REAL, MaxTorque REAL, StallTorque REAL, PermissibleShaftTorque REAL, EffectiveTorque REAL, RunningTorqueMax REAL,
-  NecessityMaxTorque REAL, EpigeneTorqueMax REAL, AllowableDischarge REAL, AllowableDischargeMax REAL, MomentaryDischargeMax REAL,
-  WarningInertia REAL, WarningTorqueDef REAL, WarningTorqueLow REAL, WarningTorqueHigh REAL, WarningAllowableDischargeDetail REAL,
-  EffectiveTorquePercent REAL, RunningTorqueMaxPercent REAL, MaxTorquePercent REAL, EpigeneTorqueMaxPercent REAL,
+  RotorInertia DOUBLE, AllowableMomentMotor DOUBLE, JL DOUBLE, InertiaRatio DOUBLE, RatedSpeed DOUBLE, MinSpeed DOUBLE, MaxSpeedMax DOUBLE, MinSpeedMin DOUBLE,
+  RatedTorque DOUBLE, MaxTorque DOUBLE, StallTorque DOUBLE, PermissibleShaftTorque DOUBLE, EffectiveTorque DOUBLE, RunningTorqueMax DOUBLE,
+  NecessityMaxTorque DOUBLE, EpigeneTorqueMax DOUBLE, AllowableDischarge DOUBLE, AllowableDischargeMax DOUBLE, MomentaryDischargeMax DOUBLE,
+  WarningInertia DOUBLE, WarningTorqueDef DOUBLE, WarningTorqueLow DOUBLE, WarningTorqueHigh DOUBLE, WarningAllowableDischargeDetail DOUBLE,
+  EffectiveTorquePercent DOUBLE, RunningTorqueMaxPercent DOUBLE, MaxTorquePercent DOUBLE, EpigeneTorqueMaxPercent DOUBLE,
   AdjudicationResult INTEGER, AdjudicationResultStr TEXT, InertiaAdjudicationStr TEXT, MaxSpeedAdjudicationStr TEXT, MinSpeedAdjudicationStr TEXT,
   EffectiveTorqueAdjudicationStr TEXT, RunningTorqueAdjudicationStr TEXT, MaxTorqueAdjudicationStr TEXT, EpigeneTorqueAdjudicationStr TEXT,
-  RegenerativeResistorNGResultStr TEXT, ExternalResistor INTEGER, ExternalResistorCapacity REAL, PureExternalResistor TEXT,
+  RegenerativeResistorNGResultStr TEXT, ExternalResistor INTEGER, ExternalResistorCapacity DOUBLE, PureExternalResistor TEXT,
   RegenerationResistanceLoadRate TEXT);
 INSERT INTO t_motor VALUES
 (1001, 'AC-90W-4', 'GH-90', 'AMP-90', '', 0, '90 W', 'Three', '200 V', 'None', 'Yes', 'Parallel', '18', '2°', 'Yes', 'Pulse',
@@ -176,7 +176,7 @@ INSERT INTO t_motor VALUES
   3, 'OK', 'OK', 'OK', '-', 'OK', 'OK', 'OK', 'OK', '', 0, 0, '', '-');
 
 -- Torque pattern: the intervals of each motor, their length [s] and torque [N·m].
-CREATE TABLE t_torque (ID INTEGER NOT NULL, interval_no INTEGER NOT NULL, Time REAL NOT NULL, IntervalTorqueS REAL NOT NULL, PRIMARY KEY (ID, interval_no));
+CREATE TABLE t_torque (ID INTEGER NOT NULL, interval_no INTEGER NOT NULL, Time DOUBLE NOT NULL, IntervalTorqueS DOUBLE NOT NULL, PRIMARY KEY (ID, interval_no));
 INSERT INTO t_torque VALUES
 (1001, 1, 0.1, 0.55), (1001, 2, 0.3, 0.2), (1001, 3, 0.1, -0.35), (1001, 4, 0.2, 0),
 (2001, 1, 0.1, 0.8), (2001, 2, 0.3, 0.4), (2001, 3, 0.1, -0.6), (2001, 4, 0.2, 0),

@@ -74,7 +74,9 @@ Public Class TFormCommitMotorPrintMenu
     End Sub
 
     Private Sub PrintDocument_PrintPage(sender As Object, e As PrintPageEventArgs) Handles PrintDocument.PrintPage
-        Dim Area As Rectangle = e.MarginBounds
+        ' The page is laid out in points: Mono places text drawn in display units 100/72 too far.
+        e.Graphics.PageUnit = GraphicsUnit.Point
+        Dim Area As New RectangleF(e.MarginBounds.X * 0.72F, e.MarginBounds.Y * 0.72F, e.MarginBounds.Width * 0.72F, e.MarginBounds.Height * 0.72F)
         Dim Top As Single = Area.Top
         Using HeaderFont As New Font(Font.FontFamily, Font.Size * 1.5F, FontStyle.Bold)
             Top = PrintText(e.Graphics, EditHeader.Text, HeaderFont, Area, Top)
@@ -85,7 +87,7 @@ Public Class TFormCommitMotorPrintMenu
         For Each Chart As Chart In FCharts
             Using Picture As New Bitmap(Chart.Width, Chart.Height)
                 Chart.DrawToBitmap(Picture, New Rectangle(0, 0, Chart.Width, Chart.Height))
-                Dim Height As Single = CSng(Area.Width * Picture.Height / Picture.Width)
+                Dim Height As Single = Area.Width * Picture.Height / Picture.Width
                 e.Graphics.DrawImage(Picture, Area.Left, Top, Area.Width, Height)
                 Top += Height + 8
             End Using
@@ -96,7 +98,7 @@ Public Class TFormCommitMotorPrintMenu
     ''' <summary>
     ''' Prints Text from Top within Area and returns the top of the next line.
     ''' </summary>
-    Private Shared Function PrintText(ByVal Graphics As Graphics, ByVal Text As String, ByVal Font As Font, ByVal Area As Rectangle, ByVal Top As Single) As Single
+    Private Shared Function PrintText(ByVal Graphics As Graphics, ByVal Text As String, ByVal Font As Font, ByVal Area As RectangleF, ByVal Top As Single) As Single
         Graphics.DrawString(Text, Font, Brushes.Black, New RectangleF(Area.Left, Top, Area.Width, Area.Bottom - Top))
         Return Top + Graphics.MeasureString(Text, Font, Area.Width).Height + 6
     End Function
