@@ -141,17 +141,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Invalidate()
         End Sub
 
-        ''' <summary>
-        ''' Draws the chart into a bitmap as it shows on the screen, for printing.
-        ''' </summary>
-        Public Shadows Sub DrawToBitmap(ByVal bitmap As Bitmap, ByVal targetBounds As Rectangle)
-            Using Graphics As Graphics = Graphics.FromImage(bitmap)
-                Graphics.TranslateTransform(targetBounds.X, targetBounds.Y)
-                Graphics.Clear(BackColor)
-                Draw(Graphics)
-            End Using
-        End Sub
-
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
             Draw(e.Graphics)
