@@ -11,12 +11,9 @@ Imports System.Windows.Forms
 Namespace Global.System.Windows.Forms.DataVisualization.Charting
 
     Public Enum ChartDashStyle
-        NotSet
-        Dash
-        DashDot
-        DashDotDot
-        Dot
-        Solid
+        NotSet = 0
+        Dash = 1
+        Solid = 5
     End Enum
 
     Public Enum IntervalAutoMode
@@ -25,8 +22,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
     End Enum
 
     Public Enum SeriesChartType
-        Point = 0
-        FastPoint = 1
         Line = 3
         FastLine = 6
     End Enum
