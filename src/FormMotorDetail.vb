@@ -616,7 +616,7 @@ Partial Public Class FormMotorDetail
                     ' columns 2 to 4 when the grid has been reshaped to two columns, where those
                     ' cells do not exist.
                     If Motor.Phase <> "DC" Then
-                        GridMotorOpt.Item(2, 0).Value = Strings.Format("%d", FMotor.ExternalResistor) & GridMotorOpt.Item(2, 0).Value
+                        GridMotorOpt.Item(2, 0).Value = FMotor.ExternalResistor & GridMotorOpt.Item(2, 0).Value
 
                         'FMotor.AllowableDischargeMax～8までの場合は"10KJ"を表示します
                         If Motor.IsBrushless AndAlso FMotor.AllowableDischargeMax >= 8 Then
@@ -830,6 +830,11 @@ Partial Public Class FormMotorDetail
             ' Handled stops the grid from painting the cell again over this result.
             e.Handled = True
 
+            ForeBrush.Dispose()
+            LinearBrush.Dispose()
+            RectBrush.Dispose()
+            Format.Dispose()
+
         End Sub
 
 #End Region
@@ -846,7 +851,7 @@ Partial Public Class FormMotorDetail
                 Me.Close()
                 'catchを追加してExceptionの発生場所を知らせてもらう
             Catch ex As System.SystemException
-                MessageBox.Show("", ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
         End Sub
         'プリントボタン
@@ -859,6 +864,7 @@ Partial Public Class FormMotorDetail
                 .ShowDialog()
                 FormMain.MotorPrintEditHeader = .EditHeader.Text
                 FormMain.MotorPrintMemoComment = .MemoComment.Text
+                .Dispose()
             End With
         End Sub
 
@@ -950,6 +956,11 @@ Partial Public Class FormMotorDetail
             e.Graphics.DrawString(myCellString, e.CellStyle.Font, System.Drawing.Brushes.Black, TRect, Format)
 
             e.Handled = True
+
+            ForeBrush.Dispose()
+            LinearBrush.Dispose()
+            RectBrush.Dispose()
+            Format.Dispose()
         End Sub
 
 
