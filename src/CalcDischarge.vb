@@ -11,14 +11,7 @@ Namespace CalcDischarge
         ''' gap. The query is left cleared.
         ''' </summary>
         Public Function GetStoppingAccuracyFormat(ByVal Query As TADOQuery) As String
-            Query.DatasetClear()
-            Query.SQLClear()
-            Query.SQL = "select msg_value from s_message where msg_class=? and msg_control=?"
-            Query.SetAdapter()
-            Query.SetParam.SelectCommand.Parameters.Add("@msg_class", OleDb.OleDbType.VarChar).Value = "calc_discharge"
-            Query.SetParam.SelectCommand.Parameters.Add("@msg_control", OleDb.OleDbType.VarChar).Value = "StoppingAccuracyFormat"
-            Query.Open()
-            GetStoppingAccuracyFormat = CStr(Query.DataTable.Rows(0).Item("msg_value"))
+            GetStoppingAccuracyFormat = CStr(Query.OpenQuery("select msg_value from s_message where msg_class=? and msg_control=?", "calc_discharge", "StoppingAccuracyFormat").Rows(0).Item("msg_value"))
             Query.DatasetClear()
         End Function
     End Class

@@ -19,7 +19,7 @@ Public Class FormMain
 
     Private Sub FormMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Query = New TADOQuery(ConfigurationManager.ConnectionStrings("Mselect3210").ConnectionString)
-        For Each Row As DataRow In OpenQuery("select msg_value,msg_control from s_message where msg_class=? order by msg_cd", "form_main").Rows
+        For Each Row As DataRow In Query.OpenQuery("select msg_value,msg_control from s_message where msg_class=? order by msg_cd", "form_main").Rows
             If CStr(Row("msg_control")) = "FormTitle" Then
                 Me.Text = CStr(Row("msg_value"))
             Else
@@ -29,16 +29,16 @@ Public Class FormMain
 
         'Drive pattern
         TorqueValue.SpeedPattern.Clear()
-        For Each Row As DataRow In OpenQuery("select time_s,speed from t_drive_pattern order by point_no").Rows
+        For Each Row As DataRow In Query.OpenQuery("select time_s,speed from t_drive_pattern order by point_no").Rows
             TorqueValue.SpeedPattern.Add(New PointF(CSng(Row("time_s")), CSng(Row("speed"))))
         Next
-        With OpenQuery("select motor_caption,modulus from s_sigmoidal_curve where in_use=?", 1).Rows(0)
+        With Query.OpenQuery("select motor_caption,modulus from s_sigmoidal_curve where in_use=?", 1).Rows(0)
             TorqueValue.GetUseSigmoidalCurve.MotorCaption = CStr(.Item("motor_caption"))
             TorqueValue.GetUseSigmoidalCurve.Modulus = CDbl(.Item("modulus"))
         End With
 
         ListMotors.DisplayMember = "Model"
-        ListMotors.DataSource = OpenQuery("select s.*,m.Model from t_selection s join t_motor m on m.ID=s.ID order by s.selection_no")
+        ListMotors.DataSource = Query.OpenQuery("select s.*,m.Model from t_selection s join t_motor m on m.ID=s.ID order by s.selection_no")
     End Sub
 
     ''' <summary>
@@ -47,15 +47,15 @@ Public Class FormMain
     Private Sub BtnDetail_Click(sender As Object, e As EventArgs) Handles BtnDetail.Click, ListMotors.DoubleClick
         Dim Selection As DataRowView = CType(ListMotors.SelectedItem, DataRowView)
         Dim Motor As New TMotor
-        With OpenQuery("select * from t_motor where ID=?", Selection("ID"))
+        With Query.OpenQuery("select * from t_motor where ID=?", Selection("ID"))
             For Each Column As DataColumn In .Columns
                 CallByName(Motor, Column.ColumnName, CallType.Let, .Rows(0)(Column))
             Next
         End With
-        For Each Row As DataRow In OpenQuery("select Time,IntervalTorqueS from t_torque where ID=? order by interval_no", Motor.ID).Rows
+        For Each Row As DataRow In Query.OpenQuery("select Time,IntervalTorqueS from t_torque where ID=? order by interval_no", Motor.ID).Rows
             Motor.TorqueList.List.Add(New TorqueValue.TTorqueValue With {.Time = CDbl(Row("Time")), .IntervalTorqueS = CDbl(Row("IntervalTorqueS"))})
         Next
-        For Each Row As DataRow In OpenQuery("select brushless_key,brushless_value from t_brushless where ID=?", Motor.ID).Rows
+        For Each Row As DataRow In Query.OpenQuery("select brushless_key,brushless_value from t_brushless where ID=?", Motor.ID).Rows
             Motor.Brushless(CStr(Row("brushless_key"))) = CStr(Row("brushless_value"))
         Next
 
@@ -69,19 +69,4 @@ Public Class FormMain
             LabelCommitModel.Text = CommitMotor.Model
         End If
     End Sub
-
-    ''' <summary>
-    ''' Runs SQL on Query with Values bound to its ? markers in order, and returns its rows.
-    ''' </summary>
-    Private Function OpenQuery(ByVal SQL As String, ByVal ParamArray Values() As Object) As DataTable
-        Query.DatasetClear()
-        Query.SQLClear()
-        Query.SQL = SQL
-        Query.SetAdapter()
-        For Each Value As Object In Values
-            Query.SetParam.SelectCommand.Parameters.Add("?", OleDb.OleDbType.Variant).Value = Value
-        Next
-        Query.Open()
-        Return Query.DataTable
-    End Function
 End Class

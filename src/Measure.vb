@@ -26,14 +26,8 @@ Namespace Global.Measure
         ''' </summary>
         Public Shared Function GetInstance(ByVal Query As Mselect3210.TADOQuery) As TMeasureManager
             If FInstance Is Nothing Then
-                Query.DatasetClear()
-                Query.SQLClear()
-                Query.SQL = "select measure_name,measure_caption,measure_rate from s_measure where measure_kind=?"
-                Query.SetAdapter()
-                Query.SetParam.SelectCommand.Parameters.Add("@measure_kind", OleDb.OleDbType.VarChar).Value = "time"
-                Query.Open()
                 Dim Manager As New TMeasureManager
-                With Query.DataTable.Rows(0)
+                With Query.OpenQuery("select measure_name,measure_caption,measure_rate from s_measure where measure_kind=?", "time").Rows(0)
                     Manager.Time.Name = CStr(.Item("measure_name"))
                     Manager.Time.Caption = CStr(.Item("measure_caption"))
                     Manager.Time.Rate = CDbl(.Item("measure_rate"))

@@ -38,13 +38,7 @@ Public Class TFormCommitMotorPrintMenu
     ''' </summary>
     Public Sub Init(ByVal Query As TADOQuery, ByVal Motor As TMotor, ByVal StoppingAccuracy As Double, ByVal ChartSpeed As Chart,
                     ByVal ChartTorque As Chart, ByVal Header As String, ByVal Memo As String)
-        Query.DatasetClear()
-        Query.SQLClear()
-        Query.SQL = "select msg_value,msg_control from s_message where msg_class=? order by msg_cd"
-        Query.SetAdapter()
-        Query.SetParam.SelectCommand.Parameters.Add("@msg_class", OleDb.OleDbType.VarChar).Value = "form_commit_motor_print_menu"
-        Query.Open()
-        For Each Row As DataRow In Query.DataTable.Rows
+        For Each Row As DataRow In Query.OpenQuery("select msg_value,msg_control from s_message where msg_class=? order by msg_cd", "form_commit_motor_print_menu").Rows
             FCaptions(CStr(Row("msg_control"))) = CStr(Row("msg_value"))
             If Controls.ContainsKey(CStr(Row("msg_control"))) Then
                 Controls(CStr(Row("msg_control"))).Text = CStr(Row("msg_value"))
