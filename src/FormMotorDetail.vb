@@ -35,7 +35,7 @@ Partial Public Class FormMotorDetail
     End Structure
 #End Region
 
-#Region "TIntegerHelper"
+#Region "TDrawGridHelper"
     Public Class TDrawGridHelper
         Public Sub New()
         End Sub
