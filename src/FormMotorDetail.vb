@@ -262,8 +262,7 @@ Partial Public Class FormMotorDetail
                 Me.ChartSpeed.Titles(0).Text = MessageContainer("ChartSpeed.Title")
                 Me.ChartTorque.Titles(0).Text = MessageContainer("ChartTorque.Title")
                 Me.ChartTorque.ChartAreas(0).AxisY.Title = MessageContainer("ChartTorque.LeftAxis")
-                Dim tf As TFormater.TSettingFormater = TFormater.Output
-                Value = tf.Format(CType(TorqueValue.GetUseSigmoidalCurve.Modulus, Double))
+                Value = TFormater.Output.Format(TorqueValue.GetUseSigmoidalCurve.Modulus)
                 Me.StaticTextSigmoidalCurve.Text = MessageContainer("LabelSigmoidalCurve") & TorqueValue.GetUseSigmoidalCurve.MotorCaption & MessageContainer("LabelSigmoidalCurveValue") & Value
 
                 Me.LabelMotorSpecific.Text = MessageContainer("LabelMotorSpecific")
