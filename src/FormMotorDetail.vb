@@ -225,7 +225,7 @@ Partial Public Class FormMotorDetail
             Dim Row As Integer
             Dim Index As String
             Dim ValueList As List(Of Object)
-            Dim Temp As String
+            Dim AccuracyText As String
             Dim Value As String
             Dim Format As String
             Dim MessageContainer As New Dictionary(Of String, String)
@@ -654,7 +654,7 @@ Partial Public Class FormMotorDetail
             End Select
 
             FStoppingAccuracy = StoppingAccuracy
-            Temp = TFormater.Output.Format(StoppingAccuracy)
+            AccuracyText = TFormater.Output.Format(StoppingAccuracy)
 
             ' The stored format has two %s markers, turned into {0} and {1} in order. For example,
             ' "±%s mm (%s)" becomes "±{0} mm ({1})", filled with the accuracy and the sensor gap.
@@ -670,9 +670,9 @@ Partial Public Class FormMotorDetail
                        Or Motor.AdjudicationResult = 6)) Then
                 ' In the reshaped layout the accuracy goes to row 2, since row 1 holds message
                 ' text.
-                GridMotorOpt.Item(1, 2).Value = String.Format(Format, Temp, FPositionRange)
+                GridMotorOpt.Item(1, 2).Value = String.Format(Format, AccuracyText, FPositionRange)
             Else
-                GridMotorOpt.Item(1, 1).Value = String.Format(Format, Temp, FPositionRange)
+                GridMotorOpt.Item(1, 1).Value = String.Format(Format, AccuracyText, FPositionRange)
             End If
 
             'MotorId>900000の時は、コミットボタンを非活性にする
